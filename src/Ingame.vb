@@ -123,7 +123,7 @@ skip:
             If Treffer = False Then 'Fehler >> Männchen weiterzeichnen
                 LoosCounter += 1
                 ' The picture file is chosen by the wrong-guess count, from 1 up to 12.
-                Me.HMan.Image = New Bitmap("data\man\" & LoosCounter & ".png")
+                Me.HMan.Image = New Bitmap("data/man/" & LoosCounter & ".png")
                 ' The game is lost after the twelfth wrong guess.
                 If (LoosCounter >= 12) Then
                     Zeit.Enabled = False
@@ -154,7 +154,7 @@ skip:
             If Ausgabe.Contains("Verloren") Then Multiplayer.Enabled = False : Zeit.Enabled = False : Ausgabe = "Verloren! Zeit: " & ZeitAnz.Text
             If Ausgabe.Contains("Aufgegeben") Then Multiplayer.Enabled = False : Zeit.Enabled = False : Ausgabe = Ausgabe & " - " & ZeitAnz.Text
             Me.Ausgabe.Text = Ausgabe
-            If Multi(1) > 0 Then Me.HMan.Image = New Bitmap("data\man\" & Multi(1) & ".png")
+            If Multi(1) > 0 Then Me.HMan.Image = New Bitmap("data/man/" & Multi(1) & ".png")
             TippedList.Items.Clear()
             For Each l As Char In Multi(2)
                 TippedList.Items.Add(l)

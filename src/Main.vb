@@ -108,7 +108,7 @@ Public Class Main
         Try
             ' A file named NoUpdate in the current directory, or the argument "noupdate", skips
             ' the check.
-            If Not My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "\NoUpdate") And cmdnoupdate = False Then
+            If Not My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "/NoUpdate") And cmdnoupdate = False Then
                 ' The second argument is the ping timeout in milliseconds.
                 If My.Computer.Network.IsAvailable And My.Computer.Network.Ping("game-host.example", "5000") Then
                     Dim Webclient As New System.Net.WebClient
@@ -145,27 +145,27 @@ Public Class Main
         If My.Computer.Network.IsAvailable And My.Computer.Network.Ping("game-host.example", "5000") Then
             'Download wird gestartet, zuerst ermittelt sich das Programm nach der lokalen Datei, ist diese vorhanden, so wird sie um-
             'benannt, damit bei einem Download-Fehler, die alte Datei wiederhergstellt werden kann
-            If IO.File.Exists("data\db.hdb") Then
+            If IO.File.Exists("data/db.hdb") Then
                 ' RenameFile takes only a new file name, not a path, so the backup stays in the
-                ' data folder as data\a_db.hdb.
-                My.Computer.FileSystem.RenameFile("data\db.hdb", "a_db.hdb")
+                ' data folder as data/a_db.hdb.
+                My.Computer.FileSystem.RenameFile("data/db.hdb", "a_db.hdb")
             End If
             'Der eigentliche Download wird gestartet
             Try
-                My.Computer.Network.DownloadFile("http://download.game-host.example/gson/hangman/db.hdb", "data\db.hdb")
+                My.Computer.Network.DownloadFile("http://download.game-host.example/gson/hangman/db.hdb", "data/db.hdb")
             Catch ex As Exception
                 'Fehler beim Download, Programm versucht daher, die vorherige Datenbank wiederherszustellen
                 MsgBox("Beim aktualisieren der Wörter ist ein Fehler aufgetreten! Die ursprüngliche Datenbank wird wiederhergestellt", MsgBoxStyle.Exclamation)
-                If IO.File.Exists("data\a_db.hdb") Then
-                    ' Same rule: "db.hdb" is a name, so the backup returns to data\db.hdb.
-                    My.Computer.FileSystem.RenameFile("data\a_db.hdb", "db.hdb")
+                If IO.File.Exists("data/a_db.hdb") Then
+                    ' Same rule: "db.hdb" is a name, so the backup returns to data/db.hdb.
+                    My.Computer.FileSystem.RenameFile("data/a_db.hdb", "db.hdb")
                 End If
                 'Es kann keine weitere Ausführtung mehr erfolgen. Es wird die momentan vorhandene Datenbank verarbeitet
                 Exit Sub
             End Try
             'Aktualisierung war erfolgreich, alte Datenbank wird nicht mehr benötigt und gelöscht
-            If IO.File.Exists("data\a_db.hdb") Then
-                My.Computer.FileSystem.DeleteFile("data\a_db.hdb")
+            If IO.File.Exists("data/a_db.hdb") Then
+                My.Computer.FileSystem.DeleteFile("data/a_db.hdb")
             End If
             'Aktualisierte Datenbank wird nun verarbeitet
             DB_Verarbeitung()
@@ -181,7 +181,7 @@ Public Class Main
     Private Sub DB_Verarbeitung()
         Try
             'Ermittelt, ob die Daten vorhanden sind
-            If Not IO.File.Exists("data\db.hdb") Then
+            If Not IO.File.Exists("data/db.hdb") Then
                 'Daten sind nicht vorhanden, es wird angeboten die neuen Daten herunter zu laden
                 If Not MsgBox("Keine Wörter für den Computer gefunden!" & vbCrLf & vbCrLf & "Sollen sie jetzt aktualisiert werden?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     'Kein Download erwünscht, Variable wird um Fehler zu verhindern auf True gesetzt
@@ -201,7 +201,7 @@ Public Class Main
             '------------------------------Flat File-------------------------------------
             Dim wort As String
             ' The file was checked to exist above, so OpenOrCreate opens it here.
-            Dim DBReader As New IO.FileStream("data\db.hdb", IO.FileMode.OpenOrCreate)
+            Dim DBReader As New IO.FileStream("data/db.hdb", IO.FileMode.OpenOrCreate)
             Dim datareader As New IO.StreamReader(DBReader)
             wort = 0
             'DB abrufen:
@@ -316,7 +316,7 @@ Public Class Main
                 'Kleine Zufallszahlengenerierung
                 Randomize()
                 Dim zz As Double
-                zz = CInt(Int(rndmax * Rnd()))
+                zz = CInt(Int((rndmax + 1) * Rnd()))
                 VWort = db(zz).ToUpper
             End If
             If PlayerMode = 2 Then
