@@ -8,31 +8,47 @@ Module Harness
         End Get
     End Property
 
-    'Legt einen Arbeitsordner mit Bildern, Wortliste (Nothing: keine) und NoUpdate an und führt body
-    'auf einem neuen STA-Thread aus, so dass My.Forms frische Formulare liefert.
-    Sub RunUi(ByVal body As Action, Optional ByVal words As String = "ab")
+    'Alle Tests laufen nacheinander auf einem STA-Thread: Mono bindet Windows Forms an den ersten.
+    ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
+    ReadOnly UiThread As Threading.Thread = StartUiThread()
+
+    Private Function StartUiThread() As Threading.Thread
+        Dim ui As New Threading.Thread(Sub()
+                                           For Each job As Action In Work.GetConsumingEnumerable()
+                                               job()
+                                           Next
+                                       End Sub) With {.IsBackground = True}
+        ui.SetApartmentState(Threading.ApartmentState.STA)
+        ui.Start()
+        Return ui
+    End Function
+
+    'Legt einen Arbeitsordner mit Bildern, Wortliste (Nothing: keine) und, wenn noUpdate, der Datei
+    'NoUpdate an, führt body auf dem UI-Thread aus und verwirft danach die Formulare von My.Forms.
+    Sub RunUi(ByVal body As Action, Optional ByVal words As String = "ab", Optional ByVal noUpdate As Boolean = True)
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "hangman-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(IO.Path.Combine(dir, "data", "man"))
         For Each png As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "man"))
             IO.File.Copy(png, IO.Path.Combine(dir, "data", "man", IO.Path.GetFileName(png)))
         Next
         If words IsNot Nothing Then IO.File.WriteAllText(IO.Path.Combine(dir, "data", "db.hdb"), words)
-        IO.File.WriteAllText(IO.Path.Combine(dir, "NoUpdate"), "")
+        If noUpdate Then IO.File.WriteAllText(IO.Path.Combine(dir, "NoUpdate"), "")
         Environment.CurrentDirectory = dir
         Dim failure As Exception = Nothing
-        Dim ui As New Threading.Thread(Sub()
-                                           Try
-                                               body()
-                                           Catch ex As Exception
-                                               failure = ex
-                                           End Try
-                                           For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                               f.Dispose()
-                                           Next
-                                       End Sub)
-        ui.SetApartmentState(Threading.ApartmentState.STA)
-        ui.Start()
-        ui.Join()
+        Dim finished As New Threading.ManualResetEventSlim
+        Work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     End Try
+                     Forms.Main = Nothing
+                     Forms.InGame = Nothing
+                     Forms.Info = Nothing
+                     Forms.Feedback = Nothing
+                     finished.Set()
+                 End Sub)
+        finished.Wait()
         If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
     End Sub
 
@@ -55,10 +71,10 @@ Module Harness
         Return texts
     End Function
 
-    'Lässt die Nachrichtenschleife ms Millisekunden laufen (Timer, Zeichnen).
-    Sub Pump(ByVal ms As Integer)
+    'Lässt die Nachrichtenschleife laufen (Timer, Zeichnen), bis done gilt, höchstens ms Millisekunden.
+    Sub PumpUntil(ByVal done As Func(Of Boolean), Optional ByVal ms As Integer = 10000)
         Dim until As Date = Now.AddMilliseconds(ms)
-        Do While Now < until
+        Do Until done() OrElse Now > until
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
@@ -76,4 +92,11 @@ Module Harness
         game.Eingabe.Text = letter
         game.BOK.PerformClick()
     End Sub
+
+    'Spricht als Gegenspieler mit dem Spielserver (im Test der Stand-in aus stubs/).
+    Function Post(ByVal body As String) As String
+        Dim wc As New Net.WebClient
+        wc.Headers.Add("Content-Type", "application/x-www-form-urlencoded")
+        Return wc.UploadString("http://game-host.example/app_ext/hangman/server.php", body)
+    End Function
 End Module

@@ -28,7 +28,7 @@ Public Class LocalGameTests
                   Assert.Equal("_ _ ", game.Ausgabe.Text)
                   Guess(game, "a")
                   Assert.Equal("A _ ", game.Ausgabe.Text)
-                  Pump(1200)
+                  PumpUntil(Function() False, 1200)
                   Guess(game, "b")
                   Assert.Equal("Gewonnen! Zeit: 00:01", game.Ausgabe.Text)
                   Assert.False(game.Eingabe.Enabled)
