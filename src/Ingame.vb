@@ -43,9 +43,9 @@ skip:
             Button1.Text = "Trennen"
             Me.Text &= " - Code: " & Vars.AuthCode
             Eingabe.Enabled = False
+            Multiplayer.Enabled = True
             MultiLoad()
             Ausgabe = Multi(0)
-            Multiplayer.Enabled = True
         End If
         If (Vars.PlayerMode = 4) Then Button1.Text = "Trennen"
         Me.Ausgabe.Text = Ausgabe
@@ -68,7 +68,12 @@ skip:
             Dim wc As New WebClient
             wc.Headers.Add("Content-Type", "application/x-www-form-urlencoded")
             ' Giving up in mode 4 sends the full solution to the server.
-            Dim response As String = wc.UploadString("http://hangman-server.example/app_ext/hangman/server.php", "o=put&code=" & Vars.AuthCode & "&w=" & "Aufgegeben: " & Lösung & "&f=" & LoosCounter)
+            Dim response As String = Nothing
+            Try
+                response = wc.UploadString("http://hangman-server.example/app_ext/hangman/server.php", "o=put&code=" & Vars.AuthCode & "&w=" & "Aufgegeben: " & Lösung & "&f=" & LoosCounter)
+            Catch ex As WebException
+                ' No answer leaves response empty, so the message below reports it.
+            End Try
             If response <> "1" Then MsgBox("Fehler bei der Kommunikation mit dem Server!", MsgBoxStyle.Critical)
         End If
         Me.Ausgabe.Text = Lösung
@@ -171,8 +176,8 @@ retry:
                 Next
                 Dim wc As New WebClient
                 wc.Headers.Add("Content-Type", "application/x-www-form-urlencoded")
-                Dim response As String = wc.UploadString("http://hangman-server.example/app_ext/hangman/server.php", "o=put&code=" & Vars.AuthCode & "&w=" & Ausgabe & "&f=" & LoosCounter & "&g=" & bchstb)
-                If response = "ip" Then MsgBox("Dieses Spiel läuft bereits! Du kannst nicht beitreten!", vbExclamation) : Me.Close()
+                Dim response As String = wc.UploadString("http://hangman-server.example/app_ext/hangman/server.php", "o=put&code=" & Vars.AuthCode & "&w=" & WebUtility.UrlEncode(Ausgabe) & "&f=" & LoosCounter & "&g=" & WebUtility.UrlEncode(bchstb))
+                If response = "ip" Then MsgBox("Dieses Spiel läuft bereits! Du kannst nicht beitreten!", vbExclamation) : Me.Close() : Exit Sub
                 ' "1" means the state was stored and "0" means no game is open under this code.
                 If response <> "1" And response <> "0" Then
                     If MsgBox("Fehler beim Kommunizieren mit dem Server! Nochmal versuchen? Bei Nein wird das Spiel abgebrochen.", vbYesNo) = MsgBoxResult.Yes Then GoTo retry Else Me.Close()
@@ -216,9 +221,15 @@ retry:
     Private Sub MultiLoad()
         Dim wc As New WebClient
         wc.Headers.Add("Content-Type", "application/x-www-form-urlencoded")
-        Dim response As String = wc.UploadString("http://hangman-server.example/app_ext/hangman/server.php", "o=see&code=" & Vars.AuthCode)
+        Dim response As String
+        Try
+            response = wc.UploadString("http://hangman-server.example/app_ext/hangman/server.php", "o=see&code=" & Vars.AuthCode)
+        Catch ex As WebException
+            ' A poll that gets no answer is skipped, and the next tick asks again.
+            Stopp = True : Exit Sub
+        End Try
 
-        If response = "ip" Then MsgBox("Dieses Spiel läuft bereits! Du kannst nicht beitreten.", vbExclamation) : Multiplayer.Enabled = False : Me.Close()
+        If response = "ip" Then Multiplayer.Enabled = False : Stopp = True : MsgBox("Dieses Spiel läuft bereits! Du kannst nicht beitreten.", vbExclamation) : Me.Close() : Exit Sub
         ' A "0" before the game has started means the other side has not answered yet. Stopp makes
         ' the tick skip Check.
         If response = "0" And Not Multistarted Then Ausgabe.Text = "Warte auf Antwort..." : Stopp = True : Exit Sub

@@ -88,6 +88,7 @@ Public Class Main
         If A = False Then
             MsgBox("Es fehlen Programmdaten! Bitte installiere das Programm erneut!", MsgBoxStyle.Critical)
             Me.Close()
+            Exit Sub
         End If
 
         'Bestimmte Start-Parameter reagieren
@@ -217,6 +218,8 @@ Public Class Main
             datareader.Close()
             'Max. Rund
             wort = wort - 1
+            ' An empty list has no word to draw, so it is reported like any other database error.
+            If wort < 0 Then Throw New IO.InvalidDataException()
             ReDim Preserve db(wort)
             rndmax = wort
             dbloaded = True

@@ -43,11 +43,11 @@ Module GameServer
             Case "/gson/hangman/db.hdb"
                 Return IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "db.hdb"))
             Case "/app_ext/hangman/server.php"
-                'Die Felder kommen unmaskiert: am ersten = geteilt, ohne Dekodierung
+                'Felder am ersten = geteilt und dekodiert (Main und das Aufgeben senden sie unmaskiert)
                 Dim fields As New Dictionary(Of String, String)
                 For Each pair In New IO.StreamReader(request.InputStream, Text.Encoding.UTF8).ReadToEnd().Split("&"c)
                     Dim parts = pair.Split({"="c}, 2)
-                    fields(parts(0)) = If(parts.Length > 1, parts(1), "")
+                    fields(parts(0)) = Net.WebUtility.UrlDecode(If(parts.Length > 1, parts(1), ""))
                 Next
                 Return Play(fields)
         End Select

@@ -66,8 +66,11 @@ Module Harness
                                     Next
                                 End Sub
         closer.Start()
-        action()
-        closer.Dispose()
+        Try
+            action()
+        Finally
+            closer.Dispose()
+        End Try
         Return texts
     End Function
 
@@ -91,6 +94,36 @@ Module Harness
     Sub Guess(ByVal game As Global.Hangman.InGame, ByVal letter As String)
         game.Eingabe.Text = letter
         game.BOK.PerformClick()
+    End Sub
+
+    'Führt action aus, während der Spielserver dem Programm mit answer antwortet oder, ohne answer,
+    'nicht erreichbar ist (ein Proxy auf diesem Rechner nimmt seine Anfragen an).
+    Sub ServerAnswers(ByVal answer As String, ByVal action As Action)
+        Dim proxy = Net.WebRequest.DefaultWebProxy
+        Dim fake As New Net.HttpListener
+        fake.Prefixes.Add("http://*:8931/")
+        If answer IsNot Nothing Then
+            fake.Start()
+            Dim serve As New Threading.Thread(Sub()
+                                                  Try
+                                                      Do
+                                                          Using response = fake.GetContext().Response
+                                                              Dim bytes = Text.Encoding.UTF8.GetBytes(answer)
+                                                              response.OutputStream.Write(bytes, 0, bytes.Length)
+                                                          End Using
+                                                      Loop
+                                                  Catch ex As Exception 'Proxy geschlossen
+                                                  End Try
+                                              End Sub) With {.IsBackground = True}
+            serve.Start()
+        End If
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://localhost:8931")
+        Try
+            action()
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+            fake.Close()
+        End Try
     End Sub
 
     'Spricht als Gegenspieler mit dem Spielserver (im Test der Stand-in aus stubs/).

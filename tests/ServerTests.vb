@@ -36,13 +36,7 @@ Public Class ServerTests
                   StartGame(Forms.Main.einSpieler).Button1.PerformClick()
                   Assert.Contains(Global.Hangman.Vars.VWort, words.Select(Function(w) w.ToUpper()))
 
-                  Dim proxy = Net.WebRequest.DefaultWebProxy
-                  Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://localhost:9")
-                  Try
-                      Assert.StartsWith("Beim aktualisieren der Wörter ist ein Fehler aufgetreten!", Dialogs(Sub() Forms.Main.Button3.PerformClick()).Single())
-                  Finally
-                      Net.WebRequest.DefaultWebProxy = proxy
-                  End Try
+                  ServerAnswers(Nothing, Sub() Assert.StartsWith("Beim aktualisieren der Wörter ist ein Fehler aufgetreten!", Dialogs(Sub() Forms.Main.Button3.PerformClick()).Single()))
                   Assert.Equal(words, IO.File.ReadAllLines("data/db.hdb"))
                   Assert.False(IO.File.Exists("data/a_db.hdb"))
               End Sub)
@@ -64,6 +58,14 @@ Public Class ServerTests
                   Assert.Equal("_ T T _ ", game.Ausgabe.Text)
                   Assert.Equal({"T", "X"}, game.TippedList.Items.Cast(Of Object).Select(Function(l) l.ToString()))
                   Assert.NotNull(game.HMan.Image)
+                  'Eine Abfrage ohne Antwort wird übergangen, die nächste zeigt den neuen Stand
+                  ServerAnswers(Nothing, Sub() PumpUntil(Function() False, 1500))
+                  Post("o=put&code=" & code & "&w=O T T _ &f=1&g=OTX")
+                  PumpUntil(Function() game.Ausgabe.Text = "O T T _ ")
+                  Assert.Equal("O T T _ ", game.Ausgabe.Text)
+                  'Läuft das Spiel schon auf einem anderen Rechner, schließt eine Meldung das Fenster
+                  ServerAnswers("ip", Sub() Assert.Equal({"Dieses Spiel läuft bereits! Du kannst nicht beitreten."}, Dialogs(Sub() PumpUntil(Function() Not game.Visible))))
+                  Assert.True(Forms.Main.Visible)
               End Sub)
     End Sub
 
@@ -81,6 +83,8 @@ Public Class ServerTests
                   Assert.Equal("_ T T _ <nextop>0<nextop>T", Post("o=see&code=" & code))
                   Guess(game, "x")
                   Assert.Equal("_ T T _ <nextop>1<nextop>XT", Post("o=see&code=" & code))
+                  ServerAnswers(Nothing, Sub() Assert.Equal({"Fehler bei der Kommunikation mit dem Server!"}, Dialogs(Sub() game.LZeigen.PerformClick())))
+                  Assert.Equal("O T T O ", game.Ausgabe.Text)
                   game.LZeigen.PerformClick()
                   Assert.Equal("Aufgegeben: O T T O <nextop>1<nextop>", Post("o=see&code=" & code))
               End Sub)
