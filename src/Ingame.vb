@@ -51,11 +51,11 @@ skip:
         Me.Ausgabe.Text = Ausgabe
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BOK.Click
+    Private Sub BOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BOK.Click
         Check()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LZeigen.Click
+    Private Sub LZeigen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LZeigen.Click
         ' Lösungsanzeige
         Dim Lösung$
         For Each c As Char In Vars.VWort
@@ -192,7 +192,7 @@ retry:
         Me.Eingabe.Text = Nothing
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
     End Sub
 

@@ -41,51 +41,51 @@ Public Class Main
         End If
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Titelaktualisierung
         Me.Text = "Hangman " & Version
 
         'Dateifehlererkennung (Medateien)
-        Dim A As Boolean = True
+        Dim DatenVorhanden As Boolean = True
         ' All twelve images from 1.png to 12.png must exist. A single missing one is enough to
         ' close the form.
         If Not IO.File.Exists("data/man/1.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/2.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/3.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/4.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/5.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/6.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/7.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/8.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/9.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/10.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/11.png") Then
-            A = False
+            DatenVorhanden = False
         End If
         If Not IO.File.Exists("data/man/12.png") Then
-            A = False
+            DatenVorhanden = False
         End If
-        If A = False Then
+        If DatenVorhanden = False Then
             MsgBox("Es fehlen Programmdaten! Bitte installiere das Programm erneut!", MsgBoxStyle.Critical)
             Me.Close()
             Exit Sub
