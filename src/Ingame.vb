@@ -102,11 +102,9 @@ skip:
                 For Each c As Char In Vars.VWort
                     If (c <> " ") Then 'Trennzeichen
                         If c = Buchstabe Then 'Treffer
-                            Dim twice As Boolean = False
                             ' Keeps a slot that is already filled from being counted into Rcount a
                             ' second time.
-                            If richtig(count) = Buchstabe Then twice = True
-                            If Not twice Then richtig(count) = Buchstabe : Rcount += 1
+                            If richtig(count) <> Buchstabe Then richtig(count) = Buchstabe : Rcount += 1
                             Treffer = True
                         End If
                         If (richtig(count) = Nothing) Then
@@ -132,7 +130,6 @@ skip:
                 ' The game is lost after the twelfth wrong guess.
                 If (LoosCounter >= 12) Then
                     Zeit.Enabled = False
-                    Ausgabe = Nothing
                     Ausgabe = "Verloren! Zeit: " & ZeitAnz.Text
                     LZeigen.Text = "Lösung"
                     Eingabe.Enabled = False

@@ -111,7 +111,7 @@ Public Class Main
             ' the check.
             If Not My.Computer.FileSystem.FileExists(My.Computer.FileSystem.CurrentDirectory & "/NoUpdate") And cmdnoupdate = False Then
                 ' The second argument is the ping timeout in milliseconds.
-                If My.Computer.Network.IsAvailable And My.Computer.Network.Ping("game-host.example", "5000") Then
+                If My.Computer.Network.IsAvailable And My.Computer.Network.Ping("game-host.example", 5000) Then
                     Dim Webclient As New System.Net.WebClient
                     Dim RemoteVersion As String = Webclient.DownloadString("http://game-host.example/appvers.php?a=hangman&v=" & Version)
                     Dim UpdateProc As New Diagnostics.Process
@@ -143,7 +143,7 @@ Public Class Main
     'DB_Download führt ein Download der Hangman Datenbank durch
     Private Sub DB_Download()
         'Ein Download kann nur durchgeführt werden, wenn Internet verfügbar ist
-        If My.Computer.Network.IsAvailable And My.Computer.Network.Ping("game-host.example", "5000") Then
+        If My.Computer.Network.IsAvailable And My.Computer.Network.Ping("game-host.example", 5000) Then
             'Download wird gestartet, zuerst ermittelt sich das Programm nach der lokalen Datei, ist diese vorhanden, so wird sie um-
             'benannt, damit bei einem Download-Fehler, die alte Datei wiederhergstellt werden kann
             If IO.File.Exists("data/db.hdb") Then
@@ -200,7 +200,7 @@ Public Class Main
             End If
 
             '------------------------------Flat File-------------------------------------
-            Dim wort As String
+            Dim wort As Integer
             ' The file was checked to exist above, so OpenOrCreate opens it here.
             Dim DBReader As New IO.FileStream("data/db.hdb", IO.FileMode.OpenOrCreate)
             Dim datareader As New IO.StreamReader(DBReader)
@@ -230,8 +230,8 @@ Public Class Main
     End Sub
 
     Private Sub EWort_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles EWort.KeyDown
-        ' Key code 13 is Enter. Suppressing the key press keeps it from reaching the text box.
-        If e.KeyCode = 13 Then
+        ' Suppressing the key press keeps Enter from reaching the text box.
+        If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
             Start()
         End If
@@ -319,7 +319,7 @@ Public Class Main
                 'Kleine Zufallszahlengenerierung
                 Randomize()
                 Dim zz As Double
-                zz = CInt(Int((rndmax + 1) * Rnd()))
+                zz = Int((rndmax + 1) * Rnd())
                 VWort = db(zz).ToUpper
             End If
             If PlayerMode = 2 Then
